@@ -33,6 +33,11 @@ Public Class MainTests
         Return True
     End Function
 
+    ' The main window's state as the window manager set it on the X server.
+    Private Shared Function WindowState() As String
+        Return Process.Start(New ProcessStartInfo("xprop", "-name Form1 WM_STATE") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+    End Function
+
     <Fact>
     Sub StartShowsTheSkinnedMainWindow()
         Run(Function()
@@ -56,6 +61,12 @@ Public Class MainTests
                 Assert.True(fForm.Visible)
                 Return Click(fForm, "504")
             End Function)
+    End Sub
+
+    <Fact>
+    Sub MinimizeIconifiesTheMainWindow()
+        Run(Function() WindowState().Contains("Normal") AndAlso Click(fForm, "502"),
+            Function() WindowState().Contains("Iconic") AndAlso Click(fForm, "504"))
     End Sub
 
     <Fact>
