@@ -1,7 +1,6 @@
 /* Stand-in for ShowWindow of Windows' User32.dll, over Xlib, for systems other than Windows.
    SW_SHOWMINIMIZED (2) asks the window manager to iconify the window's top-level window. */
 #include <X11/Xlib.h>
-#include <X11/Xutil.h>
 
 int ShowWindow(Window hWnd, int nCmdShow)
 {
@@ -11,7 +10,7 @@ int ShowWindow(Window hWnd, int nCmdShow)
     unsigned int count;
     int format;
     unsigned long items, left;
-    unsigned char *data;
+    unsigned char *data = NULL;
     XWindowAttributes attributes;
     /* The top-level window is the one that the window manager gives WM_STATE. */
     while (XGetWindowProperty(display, hWnd, wmState, 0, 0, False, AnyPropertyType, &type, &format, &items, &left, &data) == Success
@@ -19,6 +18,8 @@ int ShowWindow(Window hWnd, int nCmdShow)
         XFree(children);
         hWnd = parent;
     }
+    if (data)
+        XFree(data);
     XGetWindowAttributes(display, hWnd, &attributes);
     if (nCmdShow == 2)
         XIconifyWindow(display, hWnd, DefaultScreen(display));
