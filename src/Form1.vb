@@ -31,6 +31,7 @@ Public Class Form1
                     ' Must be set before ShowDialog, because the dialog's Load handler uses it.
                     iForm.SkinPPObj = SkinPPObj
                     iForm.ShowDialog()
+                    iForm.Dispose()
                 Case 502
                     ' Command 2 shows the window minimized.
                     Call ShowWindow(Me.Handle, 2)

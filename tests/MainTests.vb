@@ -57,7 +57,7 @@ Public Class MainTests
                 Return dialog.Visible AndAlso Click(dialog, "601")
             End Function,
             Function()
-                Assert.False(dialog.Visible)
+                Assert.True(dialog.IsDisposed)
                 Assert.True(fForm.Visible)
                 Return Click(fForm, "504")
             End Function)
